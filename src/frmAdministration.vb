@@ -122,7 +122,7 @@ Public Class frmAdministration
         End Try
     End Sub
 
-    Private Sub InstallMirrorDriver()
+    Friend Sub InstallMirrorDriver()
         Try
             Me.Cursor = Cursors.WaitCursor
             SetStatus("Installing Mirror Driver...")
