@@ -13,16 +13,9 @@ Public Class frmAnyDesk
         End If
     End Sub
 
-    Private Sub cmdStart_Click(sender As Object, e As EventArgs) Handles cmdStart.Click
+    Private Sub cmdStartStop_Click(sender As Object, e As EventArgs) Handles cmdStart.Click, cmdStop.Click
         Me.Cursor = Cursors.WaitCursor
-        ServiceControl(msServiceName, ServiceFunction_enum.Start_e, Me)
-        Me.Cursor = Cursors.Default
-        ShowState()
-    End Sub
-
-    Private Sub cmdStop_Click(sender As Object, e As EventArgs) Handles cmdStop.Click
-        Me.Cursor = Cursors.WaitCursor
-        ServiceControl(msServiceName, ServiceFunction_enum.Stop_e, Me)
+        ServiceControl(msServiceName, If(sender Is cmdStart, ServiceFunction_enum.Start_e, ServiceFunction_enum.Stop_e), Me)
         Me.Cursor = Cursors.Default
         ShowState()
     End Sub

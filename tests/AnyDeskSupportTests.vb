@@ -75,7 +75,6 @@ Public Class ReportTests
 
     <Fact>
     Public Sub ReportFailsWithoutServer()
-        IO.File.Delete(IO.Path.Combine(StartTests.sFolder, "anydesk.id"))
         Dim iBefore As Long = CountRows("TRUE")
         Dim frmAdmin As New frmAdministration
         Dim sServer As String = msRESTServer
