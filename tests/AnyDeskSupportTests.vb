@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 'stubs/setup puts the AnyDesk and mirror installer stand-ins beside this build, as beside the program
 Public Class StartTests
     Public Shared ReadOnly sFolder As String = AppDomain.CurrentDomain.BaseDirectory

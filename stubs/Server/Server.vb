@@ -3,12 +3,10 @@
 ' "sql" on MariaDB with one "p" field for each ? and answers the rows, one a line, columns
 ' tab-separated, or the last insert id for a statement without rows; 500 and the message on
 ' error. GET of a path ending in /AnyDesk_Install.exe answers the AnyDesk stand-in beside it,
-' any other GET answers "OK". The database is CANAMON_DB or the user that stubs/setup makes.
-Imports MySqlConnector
-
+' any other GET answers "OK". It signs in to MariaDB as the user that stubs/setup makes.
 Module Server
     Sub Main(sArgs As String())
-        Dim sConnection As String = If(Environment.GetEnvironmentVariable("CANAMON_DB"), "Server=localhost;User ID=canamon;Password=canamon;Database=canamon")
+        Dim sConnection As String = "Server=localhost;User ID=canamon;Password=canamon;Database=canamon"
         Dim hlListener As New Net.HttpListener
         hlListener.Prefixes.Add("http://+:" & If(sArgs.Length > 0, sArgs(0), "8080") & "/")
         hlListener.Start()
