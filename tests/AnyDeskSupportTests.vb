@@ -16,11 +16,13 @@ End Class
 Public Class PasswordTests
     <Fact>
     Public Sub PasswordReachesAnyDesksStandardInput()
+        Dim sFile As String = IO.Path.Combine(StartTests.sFolder, "anydesk.pwd")
+        IO.File.Delete(sFile)
         msPassword = "s3cret-1"
 
         SetThePassword()
 
-        Assert.Equal("s3cret-1", IO.File.ReadAllText(IO.Path.Combine(StartTests.sFolder, "anydesk.pwd")))
+        Assert.Equal("s3cret-1", IO.File.ReadAllText(sFile))
     End Sub
 
     <Fact>
