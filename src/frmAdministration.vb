@@ -99,7 +99,8 @@ Public Class frmAdministration
 
 
         Catch ex As Exception
-
+            WriteToErrorLog(msModuleName, "ReportToZaldatia", ex.Message, Erl)
+            SetStatus("Failed to Report to Server.")
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -187,7 +188,9 @@ Public Class frmAdministration
 
             Me.Refresh()
 
-            wcClient.DownloadFile("http://downloads.example/zips/Tools/AnyDesk/AnyDesk_Install.exe", sTempFile)
+            Using wcClient
+                wcClient.DownloadFile("http://downloads.example/zips/Tools/AnyDesk/AnyDesk_Install.exe", sTempFile)
+            End Using
 
             Wait(1)
 

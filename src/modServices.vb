@@ -35,6 +35,7 @@ Module modServices
     ''' <returns>Returns true when a service is stopped/started</returns>
     Public Function ServiceControl(ByVal ServiceName As String, ByVal MyFunction As ServiceFunction_enum, ByVal CallingForm As Form, Optional ByVal sMachineName As String = "", Optional ByVal sUserName As String = "", Optional ByVal sPassword As String = "") As Boolean
         Dim bReturn As Boolean = False
+        Dim sc As ServiceController = Nothing
         Try
             Dim sInstallUtil As String = "C:\Windows\Microsoft.NET\Framework\v2.0.50727\InstallUtil.exe"
             Dim sServicePath As String = DoubleQuoteMyPath(My.Application.Info.DirectoryPath & "\" & ServiceName & ".exe")
@@ -42,7 +43,7 @@ Module modServices
             ' WaitForStatus throws a timeout exception if the state is not reached within 30
             ' seconds; the Catch below turns that into a False result.
             Dim timeOut As TimeSpan = TimeSpan.FromSeconds(30)
-            Dim sc As New ServiceController(ServiceName)
+            sc = New ServiceController(ServiceName)
             ' An empty name leaves the controller pointing at the local machine.
             If sMachineName <> "" Then
                 sc.MachineName = sMachineName
@@ -77,6 +78,9 @@ Module modServices
             ' and the function returns False.
             WriteToErrorLog(msModuleName, "ServiceControl", ex.Message, Erl())
         Finally
+            If sc IsNot Nothing Then
+                sc.Dispose()
+            End If
         End Try
         Return bReturn
     End Function

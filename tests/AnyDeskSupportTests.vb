@@ -74,7 +74,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub ReportFailsWithoutServer()
+    Public Sub ReportFailsWithoutServerOrWithAnUnreadableID()
         Dim iBefore As Long = CountRows("TRUE")
         Dim frmAdmin As New frmAdministration
         Dim sServer As String = msRESTServer
@@ -87,6 +87,16 @@ Public Class ReportTests
 
         Assert.Equal("Failed to Report to Server.", frmAdmin.lblStatus.Text)
         Assert.Equal(iBefore, CountRows("TRUE"))
+
+        Dim sIDFile As String = IO.Path.Combine(StartTests.sFolder, "anydesk.id")
+        IO.File.WriteAllText(sIDFile, "12345") 'too short to split into three groups
+        Dim frmShortID As New frmAdministration
+        Try
+            Assert.Equal("", frmShortID.ReportToZaldatia())
+        Finally
+            IO.File.Delete(sIDFile)
+        End Try
+        Assert.Equal("Failed to Report to Server.", frmShortID.lblStatus.Text)
     End Sub
 
     <Fact>
