@@ -46,7 +46,6 @@ Public Class frmAdministration
     End Function
 
     Private Sub cmdReportToServer_Click(sender As Object, e As EventArgs) Handles cmdReportToServer.Click
-        Dim sRetVal As String = ""
         Try
             ReportToZaldatia()
         Catch ex As Exception
